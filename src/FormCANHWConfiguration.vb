@@ -2,6 +2,8 @@ Imports System.Threading
 Imports System.IO.Ports
 Imports CAN_Configurator.Peak.Can.Basic
 Public Class FormCANHWConfiguration
+    Private m_PcanHandle As TPCANHandle
+    Private m_Baudrate As TPCANBaudrate
 
 
     Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -227,7 +229,7 @@ Public Class FormCANHWConfiguration
             ' responsive. Timer counts seconds.
             mynow = Microsoft.VisualBasic.Timer
             mydelay = mynow + CDbl(0.5)
-            While Timer < mydelay
+            While Microsoft.VisualBasic.Timer < mydelay
                 Application.DoEvents()
             End While
         Next i
