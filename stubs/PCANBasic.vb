@@ -37,15 +37,15 @@ Namespace Peak.Can.Basic
     End Structure
 
     Public NotInheritable Class PCANBasic
-        Private Shared ReadOnly OpenChannels As New Dictionary(Of TPCANHandle, TPCANBaudrate)
+        Private Shared ReadOnly OpenChannels As New HashSet(Of TPCANHandle)
 
         Public Shared Function Initialize(ByVal Channel As TPCANHandle, ByVal Btr0Btr1 As TPCANBaudrate, ByVal HwType As Byte, ByVal IOPort As UInteger, ByVal Interrupt As UShort) As TPCANStatus
-            OpenChannels(Channel) = Btr0Btr1
+            OpenChannels.Add(Channel)
             Return TPCANStatus.PCAN_ERROR_OK
         End Function
 
         Public Shared Function Write(ByVal Channel As TPCANHandle, ByRef MessageBuffer As TPCANMsg) As TPCANStatus
-            If Not OpenChannels.ContainsKey(Channel) Then
+            If Not OpenChannels.Contains(Channel) Then
                 Return TPCANStatus.PCAN_ERROR_INITIALIZE
             End If
             Dim line As String = String.Format("{0} {1:X} [{2}]", Channel, MessageBuffer.ID, MessageBuffer.LEN)
