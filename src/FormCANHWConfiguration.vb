@@ -226,10 +226,11 @@ Public Class FormCANHWConfiguration
                 Exit For
             End If
             ' Waits half a second before the next message, while DoEvents keeps the window
-            ' responsive. Timer counts seconds.
+            ' responsive. Timer counts seconds since midnight, so the wait also ends when it
+            ' wraps to zero there.
             mynow = Microsoft.VisualBasic.Timer
             mydelay = mynow + CDbl(0.5)
-            While Microsoft.VisualBasic.Timer < mydelay
+            While Microsoft.VisualBasic.Timer < mydelay And Microsoft.VisualBasic.Timer >= mynow
                 Application.DoEvents()
             End While
         Next i
@@ -307,7 +308,7 @@ Public Class FormCANHWConfiguration
             End While
             ' Clamps to the largest ID of the frame format, e.g. standard "FFF" becomes "7FF" and
             ' extended "3FFFFFFF" becomes "1FFFFFFF".
-            If Convert.ToInt32(Module_txID.Text, 16) > IDTestvalue Then
+            If Convert.ToInt64(Module_txID.Text, 16) > IDTestvalue Then
                 Module_txID.Text = String.Format("{0:X" & IDLen.ToString & "}", IDTestvalue)
             End If
             If (rbCANFrameextended.Checked = True) Then ' Extended frame
@@ -321,7 +322,7 @@ Public Class FormCANHWConfiguration
             While Module_rxID.Text.Length < IDLen
                 Module_rxID.Text = "0" & Module_rxID.Text
             End While
-            If Convert.ToInt32(Module_rxID.Text, 16) > IDTestvalue Then
+            If Convert.ToInt64(Module_rxID.Text, 16) > IDTestvalue Then
                 Module_rxID.Text = String.Format("{0:X" & IDLen.ToString & "}", IDTestvalue)
             End If
 
@@ -512,10 +513,10 @@ Public Class FormCANHWConfiguration
     Private Sub Module_txID_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Module_txID.KeyPress
         ' only Hex numbers are allowed
 
-        Dim IDKeypress As Byte
+        Dim IDKeypress As Integer
 
         ' Lowercase a to f is upper-cased first, so it passes the A to F test.
-        IDKeypress = Convert.ToByte(Char.ToUpper(e.KeyChar))
+        IDKeypress = Convert.ToInt32(Char.ToUpper(e.KeyChar))
 
         ' Backspace
         If (IDKeypress = 8) Then
@@ -548,9 +549,9 @@ Public Class FormCANHWConfiguration
     Private Sub Module_rxID_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Module_rxID.KeyPress
         ' only Hex numbers are allowed
 
-        Dim IDKeypress As Byte
+        Dim IDKeypress As Integer
 
-        IDKeypress = Convert.ToByte(Char.ToUpper(e.KeyChar))
+        IDKeypress = Convert.ToInt32(Char.ToUpper(e.KeyChar))
 
         ' Backspace
         If (IDKeypress = 8) Then

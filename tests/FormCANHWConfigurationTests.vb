@@ -57,6 +57,12 @@ Public Class FormCANHWConfigurationTests
         raiseKeyPress.Invoke(form.Module_rxID, {other})
         Assert.True(other.Handled)
         Assert.StartsWith("Configuration for Telegram-ID:256", form.tbINFO.Text)
+
+        For Each box In {form.Module_txID, form.Module_rxID}
+            Dim cyrillic As New KeyPressEventArgs("Ж"c)
+            raiseKeyPress.Invoke(box, {cyrillic})
+            Assert.True(cyrillic.Handled)
+        Next
     End Sub
 
     <Fact>
@@ -112,14 +118,20 @@ Public Class FormCANHWConfigurationTests
 
         form.rbCANFrameextended.Checked = True
         form.Module_txID.Text = "3FFFFFFF"
+        form.Module_rxID.Text = "FFFFFFFF"
         Calculated()
         Assert.Equal("1FFFFFFF", form.Module_txID.Text)
+        Assert.Equal("1FFFFFFF", form.Module_rxID.Text)
 
         form.Module_rxID.Text = "0000012A"
         form.rBCANFrameStandard.Checked = True
         Calculated()
         Assert.Equal("7FF", form.Module_txID.Text)
         Assert.Equal("12A", form.Module_rxID.Text)
+
+        form.Module_txID.Text = "FFFFFFFF"
+        Calculated()
+        Assert.Equal("7FF", form.Module_txID.Text)
     End Sub
 
     <Fact>
