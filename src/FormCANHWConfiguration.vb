@@ -41,8 +41,8 @@ Public Class FormCANHWConfiguration
 
         ' The boxes are read as they stand. Padding and clamping happen only in
         ' Calculate_CANParameters.
-        CAN_ModuleTelegrammID = Convert.ToInt32(Module_rxID.Text, 16)
-        CAN_ModuleControlID = Convert.ToInt32(Module_txID.Text, 16)
+        CAN_ModuleControlID = Convert.ToInt32(Module_rxID.Text, 16)
+        CAN_ModuleTelegrammID = Convert.ToInt32(Module_txID.Text, 16)
 
         ' Calculate Baudrate from selected baudrate
         '
@@ -113,7 +113,7 @@ Public Class FormCANHWConfiguration
         CANConfiguratonbytes(1, 2) = CType(&H0, System.Byte)
         CANConfiguratonbytes(1, 3) = CType(&H0, System.Byte)
 
-        CANConfigID = CAN_ModuleControlID
+        CANConfigID = CAN_ModuleTelegrammID
         ' Byte 4 & 5
         CANConfiguratonbytes(1, 4) = CType(CANConfigID And &HFF, System.Byte)
         CANConfiguratonbytes(1, 5) = CType((CANConfigID And &HFF00) / 256, System.Byte)
@@ -132,7 +132,7 @@ Public Class FormCANHWConfiguration
         CANConfiguratonbytes(2, 2) = CType(&H0, System.Byte)
         CANConfiguratonbytes(2, 3) = CType(&H0, System.Byte)
 
-        CANConfigID = CAN_ModuleTelegrammID
+        CANConfigID = CAN_ModuleControlID
         ' Byte 4 & 5
         CANConfiguratonbytes(2, 4) = CType(CANConfigID And &HFF, System.Byte)
         CANConfiguratonbytes(2, 5) = CType((CANConfigID And &HFF00) / 256, System.Byte)
@@ -333,8 +333,8 @@ Public Class FormCANHWConfiguration
             Else
                 Config_CANXtd = False
             End If
-            CAN_ModuleTelegrammID = Convert.ToInt32(Module_rxID.Text, 16)
-            CAN_ModuleControlID = Convert.ToInt32(Module_txID.Text, 16)
+            CAN_ModuleControlID = Convert.ToInt32(Module_rxID.Text, 16)
+            CAN_ModuleTelegrammID = Convert.ToInt32(Module_txID.Text, 16)
 
             ' Calculate Baudrate from selected baudrate
             '
@@ -409,7 +409,7 @@ Public Class FormCANHWConfiguration
             ' Module_txID feeds message 1 and Module_rxID feeds message 2. The ID is split into
             ' four bytes, low byte first. Each masked value is an exact multiple of its divisor,
             ' so the division leaves no fraction, e.g. 0x300 gives 0, 3, 0, 0.
-            CANConfigID = CAN_ModuleControlID
+            CANConfigID = CAN_ModuleTelegrammID
             ' Byte 4 & 5
             CANConfiguratonbytes(1, 4) = CType(CANConfigID And &HFF, System.Byte)
             CANConfiguratonbytes(1, 5) = CType((CANConfigID And &HFF00) / 256, System.Byte)
@@ -430,7 +430,7 @@ Public Class FormCANHWConfiguration
             CANConfiguratonbytes(2, 2) = CType(&H0, System.Byte)
             CANConfiguratonbytes(2, 3) = CType(&H0, System.Byte)
 
-            CANConfigID = CAN_ModuleTelegrammID
+            CANConfigID = CAN_ModuleControlID
             ' Byte 4 & 5
             CANConfiguratonbytes(2, 4) = CType(CANConfigID And &HFF, System.Byte)
             CANConfiguratonbytes(2, 5) = CType((CANConfigID And &HFF00) / 256, System.Byte)
@@ -469,7 +469,7 @@ Public Class FormCANHWConfiguration
             ' Output of values to user interface
             '
             tbINFO.Text = ""
-            tbINFO.Text = tbINFO.Text & "Configuration for Telegram-ID:" & CAN_ModuleControlID.ToString & ", Control-ID:" & CAN_ModuleTelegrammID.ToString & ", "
+            tbINFO.Text = tbINFO.Text & "Configuration for Telegram-ID:" & CAN_ModuleTelegrammID.ToString & ", Control-ID:" & CAN_ModuleControlID.ToString & ", "
             If (Config_CANXtd = True) Then
                 tbINFO.Text = tbINFO.Text & "Frame Format Extended, "
             Else
