@@ -50,8 +50,6 @@ Public Class FormCANHWConfiguration
             Case TPCANBaudrate.PCAN_BAUD_1M.ToString
                 CAN_BaudRateL = 2
                 CAN_BaudRateH = &H0
-                CAN_BaudRateL = 2
-                CAN_BaudRateH = &H0
             Case TPCANBaudrate.PCAN_BAUD_500K.ToString
                 CAN_BaudRateL = 5
                 CAN_BaudRateH = &H0
@@ -137,7 +135,6 @@ Public Class FormCANHWConfiguration
         CANConfiguratonbytes(2, 4) = CType(CANConfigID And &HFF, System.Byte)
         CANConfiguratonbytes(2, 5) = CType((CANConfigID And &HFF00) / 256, System.Byte)
         CANConfiguratonbytes(2, 6) = CType((CANConfigID And &HFF0000) / (256 * 256), System.Byte)
-        CANConfiguratonbytes(2, 7) = CType((CANConfigID And &HF000000) / (256 * 256 * 256), System.Byte)
         CANConfiguratonbytes(2, 7) = CType((CANConfigID And &H1F000000) / (256 * 256 * 256), System.Byte)
         If (Config_CANXtd = True) Then
             CANConfiguratonbytes(2, 7) = CType(CANConfiguratonbytes(2, 7) Or &H80, System.Byte)
