@@ -90,26 +90,26 @@ Public Class FormCANHWConfiguration
         '              7. Byte: Commandcode for Config_Enable
         '              8. Byte: Value for Config_Enable
 
-        CANConfiguratonbytes(0, 0) = CType(&H0, System.Byte)
+        CANConfiguratonbytes(0, 0) = &H0
 
         ' First 3 Bytes - standard values
-        CANConfiguratonbytes(0, 1) = CType(&H0, System.Byte)
-        CANConfiguratonbytes(0, 2) = CType(&H0, System.Byte)
-        CANConfiguratonbytes(0, 3) = CType(&H0, System.Byte)
-        CANConfiguratonbytes(0, 4) = CType(CAN_BaudRateL, System.Byte) 'Byte 4 Baudrate-L
+        CANConfiguratonbytes(0, 1) = &H0
+        CANConfiguratonbytes(0, 2) = &H0
+        CANConfiguratonbytes(0, 3) = &H0
+        CANConfiguratonbytes(0, 4) = CAN_BaudRateL 'Byte 4 Baudrate-L
         CANConfiguratonbytes(0, 5) = CType(CAN_BaudRateH And &H3, System.Byte) ' Byte 5 Baudrate-H + Bit to enable parameter setting 
-        CANConfiguratonbytes(0, 6) = CType(&H3A, System.Byte) ' To enable parameter setting
-        CANConfiguratonbytes(0, 7) = CType(&H0, System.Byte)
+        CANConfiguratonbytes(0, 6) = &H3A ' To enable parameter setting
+        CANConfiguratonbytes(0, 7) = &H0
 
         '2. message set the module txID (modul telegramm id)
         Dim CANConfigID As Int32
 
-        CANConfiguratonbytes(1, 0) = CType(&H1, System.Byte)
+        CANConfiguratonbytes(1, 0) = &H1
 
         ' First 3 Bytes - standard values
-        CANConfiguratonbytes(1, 1) = CType(&H0, System.Byte)
-        CANConfiguratonbytes(1, 2) = CType(&H0, System.Byte)
-        CANConfiguratonbytes(1, 3) = CType(&H0, System.Byte)
+        CANConfiguratonbytes(1, 1) = &H0
+        CANConfiguratonbytes(1, 2) = &H0
+        CANConfiguratonbytes(1, 3) = &H0
 
         CANConfigID = CAN_ModuleTelegrammID
         ' Byte 4 & 5
@@ -123,12 +123,12 @@ Public Class FormCANHWConfiguration
 
 
         '2. message set the module rxID
-        CANConfiguratonbytes(2, 0) = CType(&H2, System.Byte)
+        CANConfiguratonbytes(2, 0) = &H2
 
         ' First 3 Bytes - standard values
-        CANConfiguratonbytes(2, 1) = CType(&H0, System.Byte)
-        CANConfiguratonbytes(2, 2) = CType(&H0, System.Byte)
-        CANConfiguratonbytes(2, 3) = CType(&H0, System.Byte)
+        CANConfiguratonbytes(2, 1) = &H0
+        CANConfiguratonbytes(2, 2) = &H0
+        CANConfiguratonbytes(2, 3) = &H0
 
         CANConfigID = CAN_ModuleControlID
         ' Byte 4 & 5
@@ -143,24 +143,24 @@ Public Class FormCANHWConfiguration
 
         ' To save this configuration in flash-memory of unit
         '
-        CANConfiguratonbytes(3, 0) = CType(10, System.Byte)
+        CANConfiguratonbytes(3, 0) = 10
 
         ' First 3 Bytes - standard values
-        CANConfiguratonbytes(3, 1) = CType(&H0, System.Byte)
-        CANConfiguratonbytes(3, 2) = CType(&H0, System.Byte)
-        CANConfiguratonbytes(3, 3) = CType(&H0, System.Byte)
+        CANConfiguratonbytes(3, 1) = &H0
+        CANConfiguratonbytes(3, 2) = &H0
+        CANConfiguratonbytes(3, 3) = &H0
         CANConfiguratonbytes(3, 4) = &HAA ' almost fixed
         CANConfiguratonbytes(3, 5) = &H55 ' almost fixed
         CANConfiguratonbytes(3, 6) = &HAA ' almost fixed
         CANConfiguratonbytes(3, 7) = &H55 ' almost fixed
 
         '4. Command for reset
-        CANConfiguratonbytes(4, 0) = CType(11, System.Byte)
+        CANConfiguratonbytes(4, 0) = 11
 
         ' First 3 Bytes - standard values
-        CANConfiguratonbytes(4, 1) = CType(&H0, System.Byte)
-        CANConfiguratonbytes(4, 2) = CType(&H0, System.Byte)
-        CANConfiguratonbytes(4, 3) = CType(&H0, System.Byte)
+        CANConfiguratonbytes(4, 1) = &H0
+        CANConfiguratonbytes(4, 2) = &H0
+        CANConfiguratonbytes(4, 3) = &H0
         CANConfiguratonbytes(4, 4) = &HAA ' almost fixed
         CANConfiguratonbytes(4, 5) = &H55 ' almost fixed
         CANConfiguratonbytes(4, 6) = &HAA ' almost fixed
@@ -177,8 +177,8 @@ Public Class FormCANHWConfiguration
         m_MsgData = New TPCANMsg
         m_MsgData.DATA = New Byte(7) {}
 
-        m_MsgData.ID = CType(&H7D0, System.UInt32)
-        m_MsgData.LEN = Convert.ToByte(8)
+        m_MsgData.ID = &H7D0
+        m_MsgData.LEN = 8
         m_MsgData.MSGTYPE = TPCANMessageType.PCAN_MESSAGE_STANDARD
 
         Dim err As TPCANStatus
@@ -226,7 +226,7 @@ Public Class FormCANHWConfiguration
             ' responsive. Timer counts seconds since midnight, so the wait also ends when it
             ' wraps to zero there.
             mynow = Microsoft.VisualBasic.Timer
-            mydelay = mynow + CDbl(0.5)
+            mydelay = mynow + 0.5
             While Microsoft.VisualBasic.Timer < mydelay And Microsoft.VisualBasic.Timer >= mynow
                 Application.DoEvents()
             End While
@@ -380,28 +380,28 @@ Public Class FormCANHWConfiguration
             '              7. Byte: Commandcode for Config_Enable
             '              8. Byte: Value for Config_Enable
 
-            CANConfiguratonbytes(0, 0) = CType(&H0, System.Byte)
+            CANConfiguratonbytes(0, 0) = &H0
 
             ' First 3 Bytes - standard values
-            CANConfiguratonbytes(0, 1) = CType(&H0, System.Byte)
-            CANConfiguratonbytes(0, 2) = CType(&H0, System.Byte)
-            CANConfiguratonbytes(0, 3) = CType(&H0, System.Byte)
-            CANConfiguratonbytes(0, 4) = CType(CAN_BaudRateL, System.Byte) 'Byte 4 Baudrate-L
+            CANConfiguratonbytes(0, 1) = &H0
+            CANConfiguratonbytes(0, 2) = &H0
+            CANConfiguratonbytes(0, 3) = &H0
+            CANConfiguratonbytes(0, 4) = CAN_BaudRateL 'Byte 4 Baudrate-L
             ' Only the two low bits of the high baud byte go into byte 5. The table values 0 to 2
             ' fit.
             CANConfiguratonbytes(0, 5) = CType(CAN_BaudRateH And &H3, System.Byte) ' Byte 5 Baudrate-H + Bit to enable parameter setting 
-            CANConfiguratonbytes(0, 6) = CType(&H3A, System.Byte) ' To enable parameter setting
-            CANConfiguratonbytes(0, 7) = CType(&H0, System.Byte)
+            CANConfiguratonbytes(0, 6) = &H3A ' To enable parameter setting
+            CANConfiguratonbytes(0, 7) = &H0
 
             '2. message set the module txID (modul telegramm id)
             Dim CANConfigID As Int32
 
-            CANConfiguratonbytes(1, 0) = CType(&H1, System.Byte)
+            CANConfiguratonbytes(1, 0) = &H1
 
             ' First 3 Bytes - standard values
-            CANConfiguratonbytes(1, 1) = CType(&H0, System.Byte)
-            CANConfiguratonbytes(1, 2) = CType(&H0, System.Byte)
-            CANConfiguratonbytes(1, 3) = CType(&H0, System.Byte)
+            CANConfiguratonbytes(1, 1) = &H0
+            CANConfiguratonbytes(1, 2) = &H0
+            CANConfiguratonbytes(1, 3) = &H0
 
             ' Module_txID feeds message 1 and Module_rxID feeds message 2. The ID is split into
             ' four bytes, low byte first. Each masked value is an exact multiple of its divisor,
@@ -420,12 +420,12 @@ Public Class FormCANHWConfiguration
 
 
             '2. message set the module rxID
-            CANConfiguratonbytes(2, 0) = CType(&H2, System.Byte)
+            CANConfiguratonbytes(2, 0) = &H2
 
             ' First 3 Bytes - standard values
-            CANConfiguratonbytes(2, 1) = CType(&H0, System.Byte)
-            CANConfiguratonbytes(2, 2) = CType(&H0, System.Byte)
-            CANConfiguratonbytes(2, 3) = CType(&H0, System.Byte)
+            CANConfiguratonbytes(2, 1) = &H0
+            CANConfiguratonbytes(2, 2) = &H0
+            CANConfiguratonbytes(2, 3) = &H0
 
             CANConfigID = CAN_ModuleControlID
             ' Byte 4 & 5
@@ -440,24 +440,24 @@ Public Class FormCANHWConfiguration
 
             ' To save this configuration in flash-memory of unit
             '
-            CANConfiguratonbytes(3, 0) = CType(10, System.Byte)
+            CANConfiguratonbytes(3, 0) = 10
 
             ' First 3 Bytes - standard values
-            CANConfiguratonbytes(3, 1) = CType(&H0, System.Byte)
-            CANConfiguratonbytes(3, 2) = CType(&H0, System.Byte)
-            CANConfiguratonbytes(3, 3) = CType(&H0, System.Byte)
+            CANConfiguratonbytes(3, 1) = &H0
+            CANConfiguratonbytes(3, 2) = &H0
+            CANConfiguratonbytes(3, 3) = &H0
             CANConfiguratonbytes(3, 4) = &HAA ' almost fixed
             CANConfiguratonbytes(3, 5) = &H55 ' almost fixed
             CANConfiguratonbytes(3, 6) = &HAA ' almost fixed
             CANConfiguratonbytes(3, 7) = &H55 ' almost fixed
 
             '4. Command for reset
-            CANConfiguratonbytes(4, 0) = CType(11, System.Byte)
+            CANConfiguratonbytes(4, 0) = 11
 
             ' First 3 Bytes - standard values
-            CANConfiguratonbytes(4, 1) = CType(&H0, System.Byte)
-            CANConfiguratonbytes(4, 2) = CType(&H0, System.Byte)
-            CANConfiguratonbytes(4, 3) = CType(&H0, System.Byte)
+            CANConfiguratonbytes(4, 1) = &H0
+            CANConfiguratonbytes(4, 2) = &H0
+            CANConfiguratonbytes(4, 3) = &H0
             CANConfiguratonbytes(4, 4) = &HAA ' almost fixed
             CANConfiguratonbytes(4, 5) = &H55 ' almost fixed
             CANConfiguratonbytes(4, 6) = &HAA ' almost fixed
